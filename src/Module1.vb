@@ -1,0 +1,42 @@
+Imports System.Drawing
+Imports System.Drawing.Imaging
+Imports System.IO
+
+Module Module1
+    ''' <summary>
+    ''' The bitmap is X2-X1 wide and Y2-Y1 high, so X2 must exceed X1 and Y2 must exceed Y1.
+    ''' </summary>
+    Public Function GetSnapshot(__in_X1 As Integer, __in_X2 As Integer, __in_Y1 As Integer, __in_Y2 As Integer) As Bitmap
+        Dim r As Bitmap
+        r = New Bitmap(__in_X2 - __in_X1, __in_Y2 - __in_Y1)
+        Dim g As Graphics = System.Drawing.Graphics.FromImage(r)
+        g.CopyFromScreen(New Point(__in_X1, __in_Y1), New Point(0, 0), New Point(__in_X2, __in_Y2))
+        Return r
+    End Function
+
+    ''' <summary>
+    ''' Any format other than "jpg" or "jpeg" is saved as BMP. BMP keeps identical captures
+    ''' byte-identical for hashing.
+    ''' </summary>
+    Public Function Bitmap2Byte(__in_Image As Bitmap, Optional __in_ImageFormat As String = "bmp") As Byte()
+        Using MS As New MemoryStream()
+            Select Case __in_ImageFormat.ToLower()
+                Case "jpg", "jpeg"
+                    Dim ImageFormat__ As ImageFormat
+                    ImageFormat__ = ImageFormat.Jpeg
+                    __in_Image.Save(MS, ImageFormat__)
+                Case Else
+                    Dim ImageFormat__ As ImageFormat
+                    ImageFormat__ = ImageFormat.Bmp
+                    __in_Image.Save(MS, ImageFormat__)
+            End Select
+            Dim Bytes(CInt(MS.Length)) As Byte
+            ' Save leaves the stream at its end, so it must be rewound before reading.
+            MS.Position = 0
+            MS.Read(Bytes, 0, CInt(MS.Length))
+            Bitmap2Byte = Bytes
+        End Using
+    End Function
+
+
+End Module
