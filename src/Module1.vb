@@ -10,7 +10,7 @@ Module Module1
         Dim r As Bitmap
         r = New Bitmap(__in_X2 - __in_X1, __in_Y2 - __in_Y1)
         Dim g As Graphics = System.Drawing.Graphics.FromImage(r)
-        g.CopyFromScreen(New Point(__in_X1, __in_Y1), New Point(0, 0), New Point(__in_X2, __in_Y2))
+        g.CopyFromScreen(New Point(__in_X1, __in_Y1), New Point(0, 0), r.Size)
         Return r
     End Function
 
