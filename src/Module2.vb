@@ -92,7 +92,9 @@ Module Module2
                 Rect_For_PIC_MP.bottom = __in_GameRect.top + 600
         End Select
         Form1.TextBox20.Text = RECT2Str(Rect_For_PIC_MP)
-        Return Form1.MD5(Bitmap2Byte(GetSnapshot(Rect_For_PIC_MP.left, Rect_For_PIC_MP.right, Rect_For_PIC_MP.top, Rect_For_PIC_MP.bottom)))
+        Using Snapshot As Bitmap = GetSnapshot(Rect_For_PIC_MP.left, Rect_For_PIC_MP.right, Rect_For_PIC_MP.top, Rect_For_PIC_MP.bottom)
+            Return Form1.MD5(Bitmap2Byte(Snapshot))
+        End Using
     End Function
 
     ''' <summary>
@@ -108,7 +110,9 @@ Module Module2
         Rect_For_PIC_Poly.bottom = __in_GameRect.bottom - 125
 
         Form1.TextBox23.Text = RECT2Str(Rect_For_PIC_Poly)
-        Return Form1.MD5(Bitmap2Byte(GetSnapshot(Rect_For_PIC_Poly.left, Rect_For_PIC_Poly.right, Rect_For_PIC_Poly.top, Rect_For_PIC_Poly.bottom)))
+        Using Snapshot As Bitmap = GetSnapshot(Rect_For_PIC_Poly.left, Rect_For_PIC_Poly.right, Rect_For_PIC_Poly.top, Rect_For_PIC_Poly.bottom)
+            Return Form1.MD5(Bitmap2Byte(Snapshot))
+        End Using
     End Function
 
     ''' <summary>
