@@ -31,7 +31,7 @@ Module Module1
                     ImageFormat__ = ImageFormat.Bmp
                     __in_Image.Save(MS, ImageFormat__)
             End Select
-            Dim Bytes(CInt(MS.Length)) As Byte
+            Dim Bytes(CInt(MS.Length) - 1) As Byte
             ' Save leaves the stream at its end, so it must be rewound before reading.
             MS.Position = 0
             MS.Read(Bytes, 0, CInt(MS.Length))
