@@ -1,3 +1,5 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class WatchTests
     ' Watch on reads the game's rectangle and takes one capture; off again, so that no timer runs.
     ' A message box that Watch shows is closed after a while, so that the test fails instead of waiting.
