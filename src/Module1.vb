@@ -23,13 +23,9 @@ Module Module1
         Using MS As New MemoryStream()
             Select Case __in_ImageFormat.ToLower()
                 Case "jpg", "jpeg"
-                    Dim ImageFormat__ As ImageFormat
-                    ImageFormat__ = ImageFormat.Jpeg
-                    __in_Image.Save(MS, ImageFormat__)
+                    __in_Image.Save(MS, ImageFormat.Jpeg)
                 Case Else
-                    Dim ImageFormat__ As ImageFormat
-                    ImageFormat__ = ImageFormat.Bmp
-                    __in_Image.Save(MS, ImageFormat__)
+                    __in_Image.Save(MS, ImageFormat.Bmp)
             End Select
             Dim Bytes(CInt(MS.Length) - 1) As Byte
             ' Save leaves the stream at its end, so it must be rewound before reading.
