@@ -9,7 +9,7 @@ Module Module1
     Public Function GetSnapshot(__in_X1 As Integer, __in_X2 As Integer, __in_Y1 As Integer, __in_Y2 As Integer) As Bitmap
         Dim r As Bitmap
         r = New Bitmap(__in_X2 - __in_X1, __in_Y2 - __in_Y1)
-        Using g As Graphics = System.Drawing.Graphics.FromImage(r)
+        Using g As Graphics = Graphics.FromImage(r)
             g.CopyFromScreen(New Point(__in_X1, __in_Y1), New Point(0, 0), r.Size)
         End Using
         Return r

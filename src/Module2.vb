@@ -10,7 +10,7 @@ Module Module2
     End Function
 
 
-    <System.Runtime.InteropServices.DllImport("user32.dll")>
+    <DllImport("user32.dll")>
     Public Function GetWindowRect(ByVal hWnd As IntPtr, ByRef lpRect As RECT) As Boolean
     End Function
 
