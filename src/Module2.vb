@@ -38,8 +38,6 @@ Module Module2
     Public Function Str2Rect(__in_String As String) As RECT
 
 
-        Str2Rect = Nothing
-
         Dim Rect As New RECT
         Dim Rect_Str_Array() As String
         Rect_Str_Array = Split(__in_String, " ")
